@@ -55,8 +55,8 @@ Public Class Frm_CalleLor
             For i = 0 To lst_directorios.Items.Count - 1 Step 1
                 Me.Text = "Cydatec CalleLor " & Now() & " Copiando directorios..."
                 Dim datos = ""
-                For j = Len(lst_directorios.Items.Item(i)) To 0 Step -1
-                    If Mid(lst_directorios.Items.Item(i), j, 1) = "\" Then
+                For j = Len(lst_directorios.Items.Item(i)) To 1 Step -1
+                    If Mid(lst_directorios.Items.Item(i), j, 1) = "\" Or Mid(lst_directorios.Items.Item(i), j, 1) = "/" Then
                         datos = Mid(lst_directorios.Items.Item(i), j, 100)
                         Exit For
                     End If
@@ -354,8 +354,8 @@ Public Class Frm_CalleLor
 
                         Me.Text = "Cydatec CalleLor " & Now() & " Copiando directorios..."
                         Dim datos = ""
-                        For j = Len(lst_directorios.Items.Item(i)) To 0 Step -1
-                            If Mid(lst_directorios.Items.Item(i), j, 1) = "\" Then
+                        For j = Len(lst_directorios.Items.Item(i)) To 1 Step -1
+                            If Mid(lst_directorios.Items.Item(i), j, 1) = "\" Or Mid(lst_directorios.Items.Item(i), j, 1) = "/" Then
                                 datos = Mid(lst_directorios.Items.Item(i), j, 100)
                                 Exit For
                             End If
