@@ -556,7 +556,7 @@ Public Class Frm_CalleLor
 
     Private Sub btn_dns_usuario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_dns_usuario.Click
         Clipboard.Clear()
-        Shell(Application.StartupPath & "\ODBCs.exe Usuario", AppWinStyle.MinimizedFocus, False)
+        Shell(Application.StartupPath & "\ODBCs.exe Usuario", AppWinStyle.MinimizedFocus, True)
 
         Dim textoX = Trim(Clipboard.GetText)
 
@@ -613,7 +613,7 @@ Public Class Frm_CalleLor
     Private Sub btn_dsn_sistema_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_dsn_sistema.Click
 
         Clipboard.Clear()
-        Shell(Application.StartupPath & "\ODBCs.exe Sistema", AppWinStyle.MinimizedFocus, False)
+        Shell(Application.StartupPath & "\ODBCs.exe Sistema", AppWinStyle.MinimizedFocus, True)
 
         Dim textoX = Trim(Clipboard.GetText)
 
