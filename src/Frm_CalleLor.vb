@@ -286,7 +286,7 @@ Public Class Frm_CalleLor
                                 Dim Audit_Dir As New DirectoryInfo(dia_carpeta)
                                 For Each fil In Audit_Dir.GetFiles()
 
-                                    If Trim(fil.FullName) = "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day & "\Resp-" & lst_bases.Items.Item(i).ToString & ".bak" Then
+                                    If fil.Name = "Resp-" & lst_bases.Items.Item(i).ToString & ".bak" Then
                                         Me.Compress(fil, "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day & "\")
                                     End If
 
@@ -323,7 +323,7 @@ Public Class Frm_CalleLor
                                 Dim Audit_Dir As New DirectoryInfo(dia_carpeta)
                                 For Each fil In Audit_Dir.GetFiles()
 
-                                    If Trim(fil.FullName) = "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day & "\Resp-" & lst_bases.Items.Item(i).ToString & ".bak" Then
+                                    If fil.Name = "Resp-" & lst_bases.Items.Item(i).ToString & ".bak" Then
                                         Me.Compress(fil, "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day & "\")
                                     End If
 
