@@ -42,4 +42,50 @@ Public Class VentanaTests
         Assert.AreEqual("clave", GetSetting("CalleLor", "Configuraciones", "Clave_Sql"))
     End Sub
 
+    <Test> Public Sub SeleccionarCarpetaCreaElArbolDeHoyYLaGuarda()
+        Dim frm = Abre()
+        frm.fbd_busca_carpeta.SelectedPath = servidor
+        Contesta(Sub() frm.btn_seleccion_carpeta.PerformClick(), DialogResult.Cancel)
+        Assert.AreEqual("", GetSetting("CalleLor", "Configuraciones", "Carpeta", ""))
+
+        Contesta(Sub() frm.btn_seleccion_carpeta.PerformClick(), DialogResult.OK)
+        Assert.AreEqual(servidor, frm.lbl_carpeta_escogida.Text)
+        Assert.AreEqual(servidor, GetSetting("CalleLor", "Configuraciones", "Carpeta"))
+        Assert.IsTrue(Directory.Exists(Path.Combine(servidor, "Temporales")))
+        Assert.IsTrue(Directory.Exists(Path.Combine(servidor, Hoy)))
+        Assert.IsTrue(Directory.Exists(Path.Combine(servidor, "Directorios", Hoy)))
+    End Sub
+
+    <Test> Public Sub BorrarHistorialVaciaLaLista()
+        Dim frm = Abre()
+        frm.lst_historico.Items.Add("ventas Fecha: 2026-12 Hora: 10:00")
+        frm.btn_borrar_historial.PerformClick()
+        CollectionAssert.IsEmpty(frm.lst_historico.Items)
+    End Sub
+
+    <Test> Public Sub AyudaMuestraLosPasos()
+        Dim frm = Abre()
+        StringAssert.StartsWith("Pasos a seguir:", Contesta(Sub() frm.btn_ayuda.PerformClick()).Single())
+    End Sub
+
+    <Test> Public Sub CerrarConAdvertirPreguntaYNoDejaElProgramaMinimizado()
+        Dim frm = Abre()
+        StringAssert.StartsWith("¿Esta seguro de finalizar", Contesta(Sub() frm.btn_cerrar.PerformClick(), DialogResult.No).Single())
+        Assert.IsTrue(frm.Visible)
+
+        frm.chk_impedir_apagar_pc.Checked = False
+        CollectionAssert.IsEmpty(Contesta(Sub() frm.btn_cerrar.PerformClick()))
+        Assert.IsTrue(frm.IsDisposed)
+        Assert.AreEqual("False", GetSetting("CalleLor", "Configuraciones", "Advertir"))
+    End Sub
+
+    <Test> Public Sub ActivarConClaveErroneaAvisaYVaciaNoHaceNada()
+        Dim frm = Abre()
+        Assert.AreEqual("Licencia o Id erroneos, por favor intente nuevamente...", Contesta(Sub() frm.btn_activar.PerformClick(), "MME48-0000").Last())
+        StringAssert.StartsWith("CalleLor sin licencia", frm.lbl_licencia.Text)
+        Assert.IsFalse(frm.chk_online.Checked)
+        Assert.AreEqual(1, Contesta(Sub() frm.btn_activar.PerformClick(), "").Count)
+        Assert.AreEqual("", GetSetting("CalleLor", "Configuraciones", "Licencia_activa", ""))
+    End Sub
+
 End Class
