@@ -46,6 +46,15 @@ Public Class RespaldoTests
         libre.Stop()
         Using servidorFtp = Process.Start("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p " & puerto & " -w -u respaldo -P clave -d """ & subidos & """")
             Try
+                For intento = 1 To 100
+                    Try
+                        Using cliente As New TcpClient("127.0.0.1", puerto)
+                        End Using
+                        Exit For
+                    Catch ex As SocketException
+                        Threading.Thread.Sleep(100)
+                    End Try
+                Next
                 Dim frm = Abre("Carpeta", destino, "ODBC1", "ventas", "DIRECTORIO1", origen)
                 Contesta(Sub() frm.btn_configuracion_ftp.PerformClick(),
                          New Action(Of Form)(Sub(f)
@@ -55,7 +64,6 @@ Public Class RespaldoTests
                                                  ftp.txt_clave.Text = "clave"
                                                  ftp.btn_guardar.PerformClick()
                                              End Sub))
-                Threading.Thread.Sleep(1000)
                 frm.txt_hora.Text = Now.Hour
                 frm.txt_minuto.Text = Now.Minute
 
