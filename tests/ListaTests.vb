@@ -15,6 +15,7 @@ Public Class ListaTests
 
     <Test> Public Sub DnsSisAgregaLosDsnDelSistemaYNoNadaSiSeRechaza()
         DeclaraBase("ventas", "")
+        DeclaraBase("nomina", "")
         DeclaraBase("central", "", sistema:=True)
         Dim frm = Abre()
 
