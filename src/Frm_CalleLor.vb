@@ -311,7 +311,7 @@ Public Class Frm_CalleLor
                         If btn_configuracion_ftp.BackColor = Color.LightGreen Then
                             Dim valor_servidor_ftp = GetSetting("CalleLor", "Configuraciones", "ftp", "")
                             Dim valor_servidor_usuario = GetSetting("CalleLor", "Configuraciones", "usuario", "")
-                            Dim valor_servidor_password = GetSetting("CalleLor", "Configuraciones", "clave", "")
+                            Dim valor_servidor_password = Frm_Configura_ftp.Desprotege(GetSetting("CalleLor", "Configuraciones", "clave", ""))
                             Dim valor_servidor_progreso As Boolean = GetSetting("CalleLor", "Configuraciones", "mostrar_progreso", True)
                             Dim valor_servidor_tiempo_milisegundos As Integer = GetSetting("CalleLor", "Configuraciones", "tiempo_milisegundos", "500")
 

@@ -1,10 +1,13 @@
+Imports System.Security.Cryptography
+Imports System.Text
+
 Public Class Frm_Configura_ftp
 
     Private Sub Frm_Configura_ftp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.txt_ftp.Text = GetSetting("CalleLor", "Configuraciones", "ftp", "")
         Me.txt_usuario.Text = GetSetting("CalleLor", "Configuraciones", "usuario", "")
-        Me.txt_clave.Text = GetSetting("CalleLor", "Configuraciones", "clave", "")
+        Me.txt_clave.Text = Desprotege(GetSetting("CalleLor", "Configuraciones", "clave", ""))
 
         'Mostrar progreso llena un checkbox con un valor booleano
         Me.chk_mostrar_progreso.Checked = GetSetting("CalleLor", "Configuraciones", "mostrar_progreso", True)
@@ -33,7 +36,7 @@ Public Class Frm_Configura_ftp
             'Guardar configuraciones
             SaveSetting("CalleLor", "Configuraciones", "ftp", Me.txt_ftp.Text)
             SaveSetting("CalleLor", "Configuraciones", "usuario", Me.txt_usuario.Text)
-            SaveSetting("CalleLor", "Configuraciones", "clave", Me.txt_clave.Text)
+            SaveSetting("CalleLor", "Configuraciones", "clave", Protege(Me.txt_clave.Text))
             SaveSetting("CalleLor", "Configuraciones", "mostrar_progreso", Me.chk_mostrar_progreso.Checked)
             SaveSetting("CalleLor", "Configuraciones", "tiempo_milisegundos", Me.txt_espera.Text)
 
@@ -60,4 +63,17 @@ Public Class Frm_Configura_ftp
         Me.Close()
         Me.Dispose()
     End Sub
+
+    'La clave se guarda cifrada para el usuario de Windows actual
+    Public Shared Function Protege(ByVal clave As String) As String
+        Return Convert.ToBase64String(ProtectedData.Protect(Encoding.UTF8.GetBytes(clave), Nothing, DataProtectionScope.CurrentUser))
+    End Function
+
+    Public Shared Function Desprotege(ByVal guardada As String) As String
+        Try
+            Return Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(guardada), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return guardada 'Vacia o guardada sin cifrar
+        End Try
+    End Function
 End Class

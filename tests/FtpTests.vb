@@ -19,7 +19,14 @@ Public Class FtpTests
 
         CollectionAssert.AreEqual({"Falta FTP", "Falta Usuario", "Falta Clave"}, mensajes.Skip(1))
         Assert.AreEqual("ftp://127.0.0.1/", GetSetting("CalleLor", "Configuraciones", "ftp"))
-        Assert.AreEqual("clave", GetSetting("CalleLor", "Configuraciones", "clave"))
+        Assert.AreNotEqual("clave", GetSetting("CalleLor", "Configuraciones", "clave"))
+        Dim cargada = ""
+        Contesta(Sub() frm.btn_configuracion_ftp.PerformClick(),
+                 New Action(Of Form)(Sub(f)
+                                         cargada = CType(f, Frm_Configura_ftp).txt_clave.Text
+                                         CType(f, Frm_Configura_ftp).btn_cancelar.PerformClick()
+                                     End Sub))
+        Assert.AreEqual("clave", cargada)
         Assert.AreEqual("500", GetSetting("CalleLor", "Configuraciones", "tiempo_milisegundos"))
         Assert.AreEqual("False", GetSetting("CalleLor", "Configuraciones", "mostrar_progreso"))
         Assert.AreEqual(Color.LightGreen, frm.btn_configuracion_ftp.BackColor)
