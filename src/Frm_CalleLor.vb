@@ -586,18 +586,19 @@ Public Class Frm_CalleLor
             Exit Sub
         End If
 
-        Dim words2 As String() = textoX.Split(divisor)
-        For Each word In words2
-            lst_bases.Items.Add(word)
-        Next
+        Dim words2 As String() = textoX.Split(New Char() {divisor}, StringSplitOptions.RemoveEmptyEntries)
 
         guardar_hora_minuto()
 
 
-        If lst_bases.Items.Count > 99 Then
+        If lst_bases.Items.Count + words2.Length > 99 Then
             MsgBox("Esta versión de CalleLor soporta un máximo de 30 bases de datos...", MsgBoxStyle.Information, "Restricción alcanzada...")
             Exit Sub
         End If
+
+        For Each word In words2
+            lst_bases.Items.Add(word)
+        Next
 
 
         For i = 0 To 99 Step 1
@@ -643,18 +644,19 @@ Public Class Frm_CalleLor
             Exit Sub
         End If
 
-        Dim words2 As String() = textoX.Split(divisor)
-        For Each word In words2
-            lst_bases.Items.Add(word)
-        Next
+        Dim words2 As String() = textoX.Split(New Char() {divisor}, StringSplitOptions.RemoveEmptyEntries)
 
         guardar_hora_minuto()
 
 
-        If lst_bases.Items.Count > 99 Then
+        If lst_bases.Items.Count + words2.Length > 99 Then
             MsgBox("Esta versión de CalleLor soporta un máximo de 30 bases de datos...", MsgBoxStyle.Information, "Restricción alcanzada...")
             Exit Sub
         End If
+
+        For Each word In words2
+            lst_bases.Items.Add(word)
+        Next
 
         For i = 0 To 99 Step 1
             SaveSetting("CalleLor", "Configuraciones", "ODBC" & i + 1, "")

@@ -1,24 +1,28 @@
 Public Class ListaTests
     Inherits Prueba
 
-    <Test> Public Sub DnsUsrAgregaYGuardaLosDsnDelUsuario()
-        DeclaraBase("ventas", "")
-        DeclaraBase("nomina", "")
+    <Test> Public Sub DnsUsrAgregaYGuardaLosDsnDelUsuarioYNingunoVacio()
         DeclaraBase("central", "", sistema:=True)
         Dim frm = Abre()
+        Contesta(Sub() frm.btn_dns_usuario.PerformClick(), DialogResult.Yes)
+        CollectionAssert.IsEmpty(frm.lst_bases.Items)
 
+        DeclaraBase("ventas", "")
+        DeclaraBase("nomina", "")
         StringAssert.EndsWith(vbNewLine & "ventas" & vbNewLine & "nomina" & vbNewLine, Contesta(Sub() frm.btn_dns_usuario.PerformClick(), DialogResult.Yes).Single())
 
         CollectionAssert.AreEqual({"ventas", "nomina"}, frm.lst_bases.Items)
         Assert.AreEqual("nomina", GetSetting("CalleLor", "Configuraciones", "ODBC2"))
     End Sub
 
-    <Test> Public Sub DnsSisAgregaLosDsnDelSistemaYNoNadaSiSeRechaza()
+    <Test> Public Sub DnsSisAgregaLosDsnDelSistemaYNadaSiNoHayOSeRechaza()
         DeclaraBase("ventas", "")
         DeclaraBase("nomina", "")
-        DeclaraBase("central", "", sistema:=True)
         Dim frm = Abre()
+        Contesta(Sub() frm.btn_dsn_sistema.PerformClick(), DialogResult.Yes)
+        CollectionAssert.IsEmpty(frm.lst_bases.Items)
 
+        DeclaraBase("central", "", sistema:=True)
         Contesta(Sub() frm.btn_dsn_sistema.PerformClick(), DialogResult.No)
         CollectionAssert.IsEmpty(frm.lst_bases.Items)
 
