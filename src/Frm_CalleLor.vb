@@ -405,6 +405,9 @@ Public Class Frm_CalleLor
 
         Dim base As String
         base = InputBox("Por favor ingrese el nombre ODBC que apunta a la base de datos a respaldar...", "Nombre ODBC", "")
+        If Trim(base) = "" Then
+            Exit Sub
+        End If
 
         lst_bases.Items.Add(base)
 

@@ -31,8 +31,10 @@ Public Class ListaTests
         Assert.AreEqual("central", GetSetting("CalleLor", "Configuraciones", "ODBC1"))
     End Sub
 
-    <Test> Public Sub AnadirBaseAgregaYGuardaElNombre()
+    <Test> Public Sub AnadirBaseAgregaYGuardaElNombreYNadaSiSeCancela()
         Dim frm = Abre("ODBC1", "ventas")
+        Contesta(Sub() frm.btn_agregar_base.PerformClick(), DialogResult.Cancel)
+        CollectionAssert.AreEqual({"ventas"}, frm.lst_bases.Items)
         Contesta(Sub() frm.btn_agregar_base.PerformClick(), "nomina")
         CollectionAssert.AreEqual({"ventas", "nomina"}, frm.lst_bases.Items)
         Assert.AreEqual("nomina", GetSetting("CalleLor", "Configuraciones", "ODBC2"))
