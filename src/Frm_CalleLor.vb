@@ -38,13 +38,16 @@ Public Class Frm_CalleLor
                         cons.Open("Provider=MSDataShape;DSN=" & lst_bases.Items.Item(i) & ";uid=SA;pwd=" & txt_clave_sql.Text)
                     End If
 
-                    If Dir(lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i) & ".bak", FileAttribute.Archive) <> "" Then
-                        Kill(lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i) & ".bak")
-                    End If
+                    Try
+                        If Dir(lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i) & ".bak", FileAttribute.Archive) <> "" Then
+                            Kill(lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i) & ".bak")
+                        End If
 
-                    cons.Execute("BACKUP DATABASE [" & lst_bases.Items.Item(i).ToString.Replace("]", "]]") & "] TO DISK='" & (lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i).ToString & ".bak").Replace("'", "''") & "'", , -1)
+                        cons.Execute("BACKUP DATABASE [" & lst_bases.Items.Item(i).ToString.Replace("]", "]]") & "] TO DISK='" & (lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i).ToString & ".bak").Replace("'", "''") & "'", , -1)
 
-                    cons.Close()
+                    Finally
+                        cons.Close()
+                    End Try
 
                     My.Computer.FileSystem.CopyFile("" & lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i).ToString & ".bak", "" & lbl_carpeta_escogida.Text & "/" & Year(Now) & "/Mes-" & Month(Now) & "/Dia-" & Now.Day & "/Resp-" & lst_bases.Items.Item(i).ToString & ".bak", True)
                     lst_historico.Items.Add(lst_bases.Items.Item(i) & " Fecha: " & Now.Year & "-" & Now.Month & " Hora: " & Now.ToString("HH") & ":" & Now.ToString("mm"))
@@ -261,13 +264,16 @@ Public Class Frm_CalleLor
                             cons.Open("Provider=MSDataShape;DSN=" & lst_bases.Items.Item(i) & ";uid=SA;pwd=" & txt_clave_sql.Text)
                         End If
 
-                        If Dir(lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i) & ".bak", FileAttribute.Archive) <> "" Then
-                            Kill(lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i) & ".bak")
-                        End If
+                        Try
+                            If Dir(lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i) & ".bak", FileAttribute.Archive) <> "" Then
+                                Kill(lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i) & ".bak")
+                            End If
 
-                        cons.Execute("BACKUP DATABASE [" & lst_bases.Items.Item(i).ToString.Replace("]", "]]") & "] TO DISK='" & (lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i).ToString & ".bak").Replace("'", "''") & "'", , -1)
+                            cons.Execute("BACKUP DATABASE [" & lst_bases.Items.Item(i).ToString.Replace("]", "]]") & "] TO DISK='" & (lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i).ToString & ".bak").Replace("'", "''") & "'", , -1)
 
-                        cons.Close()
+                        Finally
+                            cons.Close()
+                        End Try
 
 
                         My.Computer.FileSystem.CopyFile("" & lbl_carpeta_escogida.Text & "\Temporales\Temp_" & lst_bases.Items.Item(i).ToString & ".bak", "" & lbl_carpeta_escogida.Text & "/" & Year(Now) & "/Mes-" & Month(Now) & "/Dia-" & Now.Day & "/Resp-" & lst_bases.Items.Item(i).ToString & ".bak", True)
