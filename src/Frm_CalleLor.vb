@@ -742,9 +742,9 @@ Public Class Frm_CalleLor
 
     Private Sub btn_startup_windows_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_startup_windows.Click
 
-        If AddStartUpApplication(My.Computer.FileSystem.CurrentDirectory & "\CalleLor.exe", "CalleLor") = True Then
+        If AddStartUpApplication(Application.ExecutablePath, "CalleLor") = True Then
             MsgBox("Se añadio al registro del sistema el inicio de CalleLor...")
-            MsgBox("Path: " & My.Computer.FileSystem.CurrentDirectory & "\CalleLor.exe" & vbNewLine & "Descripcion: CalleLor")
+            MsgBox("Path: " & Application.ExecutablePath & vbNewLine & "Descripcion: CalleLor")
         Else
             MsgBox("Para utilizar esta opcion inicie CalleLor como administrador....")
         End If

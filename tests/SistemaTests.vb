@@ -7,7 +7,7 @@ Public Class SistemaTests
         Try
             Dim frm = Abre()
             StringAssert.StartsWith("Se añadio al registro", Contesta(Sub() frm.btn_startup_windows.PerformClick()).First())
-            Assert.AreEqual(Environment.CurrentDirectory & "\CalleLor.exe", run.GetValue("CalleLor"))
+            Assert.AreEqual(Application.ExecutablePath, run.GetValue("CalleLor"))
         Finally
             If antes Is Nothing Then run.DeleteValue("CalleLor", False) Else run.SetValue("CalleLor", antes)
         End Try
