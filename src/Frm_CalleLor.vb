@@ -287,7 +287,6 @@ Public Class Frm_CalleLor
 
 
                             Try
-                                Dim ruta_carpeta_dia = "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day
                                 Dim dia_carpeta = "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day
                                 Dim Audit_Dir As New DirectoryInfo(dia_carpeta)
                                 For Each fil In Audit_Dir.GetFiles()
@@ -324,7 +323,6 @@ Public Class Frm_CalleLor
 
                             Try
 
-                                Dim ruta_carpeta_dia = "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day
                                 Dim dia_carpeta = "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day
                                 Dim Audit_Dir As New DirectoryInfo(dia_carpeta)
                                 For Each fil In Audit_Dir.GetFiles()
