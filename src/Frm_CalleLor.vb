@@ -288,8 +288,8 @@ Public Class Frm_CalleLor
 
                             Try
                                 Dim dia_carpeta = "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day
-                                Dim Audit_Dir As New DirectoryInfo(dia_carpeta)
-                                For Each fil In Audit_Dir.GetFiles()
+                                Dim carpeta_del_dia As New DirectoryInfo(dia_carpeta)
+                                For Each fil In carpeta_del_dia.GetFiles()
 
                                     If fil.Name = "Resp-" & lst_bases.Items.Item(i).ToString & ".bak" Then
                                         Me.Compress(fil, "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day & "\")
@@ -324,8 +324,8 @@ Public Class Frm_CalleLor
                             Try
 
                                 Dim dia_carpeta = "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day
-                                Dim Audit_Dir As New DirectoryInfo(dia_carpeta)
-                                For Each fil In Audit_Dir.GetFiles()
+                                Dim carpeta_del_dia As New DirectoryInfo(dia_carpeta)
+                                For Each fil In carpeta_del_dia.GetFiles()
 
                                     If fil.Name = "Resp-" & lst_bases.Items.Item(i).ToString & ".bak" Then
                                         Me.Compress(fil, "" & lbl_carpeta_escogida.Text & "\" & Year(Now) & "\Mes-" & Month(Now) & "\Dia-" & Now.Day & "\")
